@@ -3,6 +3,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Declare Function UnregisterHotKey Lib "user32" (ByVal hWnd As IntPtr, ByVal id As Integer) As Integer
+    Private Declare Function RegisterHotKeyApi Lib "user32" Alias "RegisterHotKey" (ByVal hWnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
     Private id As Integer
     Private lParam As IntPtr
 
@@ -16,6 +17,14 @@ Partial Public Class Form1
         Control = &H2
         Shift = &H4
     End Enum
+    ''' <summary>
+    ''' Registers the key for this window and stores in lParam what WM_HOTKEY carries for it: the key
+    ''' code in the high word and the modifiers in the low word.
+    ''' </summary>
+    Private Sub RegisterHotKey(ByVal hWnd As IntPtr, ByVal key As Keys, ByVal modifiers As KeyModifiers, ByVal id As Integer, ByRef lParam As IntPtr)
+        lParam = New IntPtr((key << 16) Or modifiers)
+        RegisterHotKeyApi(hWnd, id, modifiers, key)
+    End Sub
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
         ' Releases the hot key registered for this handle and id while the handle still exists.
         UnregisterHotKey(Me.Handle, id)
