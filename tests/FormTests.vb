@@ -49,8 +49,12 @@ Public Class FormTests
     ' The x of every pixel of that colour on row y, each run of neighbours counted once.
     Private Shared Function Xs(ByVal bmp As Bitmap, ByVal y As Integer, ByVal colour As Color) As List(Of Integer)
         Dim found As New List(Of Integer)
+        Dim last = -2
         For x = 0 To bmp.Width - 1
-            If bmp.GetPixel(x, y).ToArgb() = colour.ToArgb() AndAlso Not found.Contains(x - 1) Then found.Add(x)
+            If bmp.GetPixel(x, y).ToArgb() = colour.ToArgb() Then
+                If x > last + 1 Then found.Add(x)
+                last = x
+            End If
         Next
         Return found
     End Function
