@@ -25,8 +25,8 @@ Public Class Form4
                 Me.Size = New Size(800, 30)
             Case 2 'XGA
                 mx = 1024
-                PictureBox1.Size = New Size(1028, 30)
-                Me.Size = New Size(1028, 30)
+                PictureBox1.Size = New Size(1024, 30)
+                Me.Size = New Size(1024, 30)
             Case 3 'SXGA
                 mx = 1280
                 PictureBox1.Size = New Size(1280, 30)
@@ -102,7 +102,7 @@ Public Class Form4
             If Form2.dot6i < 216 Then
                 ' Only drawn while Form2 shows the matching marker.
                 gapx6i = CSng(Math.Round(unit * gap6i, 0))
-                Select Case gap
+                Select Case gap6i
                     Case Is < 0
                         e.Graphics.DrawLine(Pens.Crimson, mid - gapx6i, 0, mid - gapx6i, 30)
                     Case 0
@@ -182,6 +182,8 @@ Public Class Form4
                 End Select
             End If
         End If
+        fnt1.Dispose()
+        fnt2.Dispose()
     End Sub
 
 End Class

@@ -129,7 +129,7 @@ Public Class FormTests
         Assert.Equal(800, PRE.My.Forms.Form4.PictureBox1.Width)
         f1.TSComboBox2.SelectedIndex = 2
         Painted(PRE.My.Forms.Form4.PictureBox1)
-        Assert.Equal(1028, PRE.My.Forms.Form4.PictureBox1.Width)
+        Assert.Equal(1024, PRE.My.Forms.Form4.PictureBox1.Width)
     End Sub
 
     <Fact>
@@ -248,6 +248,11 @@ Public Class FormTests
         bmp = Painted(f4.PictureBox1)
         Assert.Empty(Xs(bmp, 28, Color.Orange))
         Assert.Empty(Xs(bmp, 28, Color.Red))
+        ' The crimson line follows its own gap, not the red one's.
+        f4.gap = 0
+        f2.dot6i = 100
+        f4.gap6i = 1
+        Assert.Equal(New Integer() {333}, Xs(Painted(f4.PictureBox1), 28, Color.Crimson))
     End Sub
 
     <Fact>
