@@ -23,7 +23,7 @@ Partial Class Form1
         Me.GAPBoxToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Angle360ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.Ru1erToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RulerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripTextBox()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.NaviGAPToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -51,7 +51,7 @@ Partial Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSComboBox1, Me.TSComboBox2, Me.GAPBoxToolStripMenuItem, Me.Angle360ToolStripMenuItem, Me.ToolStripSeparator1, Me.Ru1erToolStripMenuItem, Me.ToolStripTextBox1, Me.ToolStripSeparator2, Me.NaviGAPToolStripMenuItem, Me.NaviSPToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSComboBox1, Me.TSComboBox2, Me.GAPBoxToolStripMenuItem, Me.Angle360ToolStripMenuItem, Me.ToolStripSeparator1, Me.RulerToolStripMenuItem, Me.ToolStripTextBox1, Me.ToolStripSeparator2, Me.NaviGAPToolStripMenuItem, Me.NaviSPToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         '
         'TSComboBox1
@@ -80,11 +80,11 @@ Partial Class Form1
         '
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         '
-        'Ru1erToolStripMenuItem
+        'RulerToolStripMenuItem
         '
-        Me.Ru1erToolStripMenuItem.CheckOnClick = True
-        Me.Ru1erToolStripMenuItem.Name = "Ru1erToolStripMenuItem"
-        Me.Ru1erToolStripMenuItem.Text = "Ruler"
+        Me.RulerToolStripMenuItem.CheckOnClick = True
+        Me.RulerToolStripMenuItem.Name = "RulerToolStripMenuItem"
+        Me.RulerToolStripMenuItem.Text = "Ruler"
         '
         'ToolStripTextBox1
         '

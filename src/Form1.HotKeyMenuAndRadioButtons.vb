@@ -40,7 +40,7 @@ Partial Public Class Form1
         ' Form4 reads the combo itself when painting. An empty selection saves -1.
         My.Settings.Size = CShort(TSComboBox2.SelectedIndex)
     End Sub
-    Private Sub ToolStripComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TSComboBox1.SelectedIndexChanged
+    Private Sub TSComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TSComboBox1.SelectedIndexChanged
         Form2.Refresh()
         My.Settings.Power = CShort(TSComboBox1.SelectedIndex)
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class Form1
         My.Settings.f4y = Form4.Location.Y
         ' Form4 draws both the ruler and the guide lines, so it closes only when both options are
         ' off. Activate returns focus to Form1 after Show.
-        If NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse Ru1erToolStripMenuItem.CheckState = CheckState.Checked Then
+        If NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse RulerToolStripMenuItem.CheckState = CheckState.Checked Then
             Form4.Owner = Me
             Form4.Show()
             Me.Activate()
@@ -60,13 +60,13 @@ Partial Public Class Form1
             Form4.Close()
         End If
     End Sub
-    Private Sub Ru1erToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Ru1erToolStripMenuItem.Click
+    Private Sub RulerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RulerToolStripMenuItem.Click
         ' Same show and close rule as the Navi GAP handler.
-        My.Settings.c2 = CStr(Ru1erToolStripMenuItem.Checked)
+        My.Settings.c2 = CStr(RulerToolStripMenuItem.Checked)
         Form4.SetDesktopLocation(My.Settings.f4x, My.Settings.f4y)
         My.Settings.f4x = Form4.Location.X
         My.Settings.f4y = Form4.Location.Y
-        If NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse Ru1erToolStripMenuItem.CheckState = CheckState.Checked Then
+        If NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse RulerToolStripMenuItem.CheckState = CheckState.Checked Then
             Form4.Owner = Me
             Form4.Show()
             Me.Activate()
@@ -93,7 +93,7 @@ Partial Public Class Form1
             Form2.Close()
         End If
     End Sub
-    Private Sub CheckBox_Click(sender As Object, e As EventArgs) Handles Ru1erToolStripMenuItem.Click, ToolStripTextBox1.Validated, NaviGAPToolStripMenuItem.Click
+    Private Sub RulerWidth_Apply(sender As Object, e As EventArgs) Handles RulerToolStripMenuItem.Click, ToolStripTextBox1.Validated, NaviGAPToolStripMenuItem.Click
         ' Non-numeric text makes CSng fail. Skipping the error keeps the previous saved value, and
         ' Form4 paints with its own default.
         On Error Resume Next

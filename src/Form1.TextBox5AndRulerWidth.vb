@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "########调仓日区域########"
+#Region "TextBox5"
 
     Private Sub TextBox5_Enter(sender As System.Object, e As EventArgs) Handles TextBox5.Click, TextBox5.Enter
         TextBox5.SelectAll()
@@ -28,7 +28,7 @@ Partial Public Class Form1
 
     End Sub
 #End Region
-#Region "########调仓基准日区域######"
+#Region "Ruler width box"
 
     Private Sub ToolStripTextBox1_Enter(sender As Object, e As EventArgs) Handles ToolStripTextBox1.Click
         ToolStripTextBox1.SelectAll()

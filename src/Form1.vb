@@ -23,7 +23,7 @@ Partial Public Class Form1
     Friend WithEvents GAPBoxToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Angle360ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents Ru1erToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RulerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents NaviGAPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -55,7 +55,7 @@ Partial Public Class Form1
         ' Opacity runs from 0 (invisible) to 1 (opaque) and is restored as last saved.
         Form4.Opacity = My.Settings.f4op
         Me.NaviGAPToolStripMenuItem.Checked = My.Settings.c1
-        Me.Ru1erToolStripMenuItem.Checked = My.Settings.c2
+        Me.RulerToolStripMenuItem.Checked = My.Settings.c2
         Me.GAPBoxToolStripMenuItem.Checked = My.Settings.c3
         Me.Angle360ToolStripMenuItem.Checked = My.Settings.c4
         Me.NaviSPToolStripMenuItem.Checked = My.Settings.c5
@@ -76,7 +76,7 @@ Partial Public Class Form1
         End If
 
         ' Form4 is shown if either the NaviGAP or the ruler option is checked.
-        If Me.NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse Me.Ru1erToolStripMenuItem.CheckState = CheckState.Checked Then
+        If Me.NaviGAPToolStripMenuItem.CheckState = CheckState.Checked OrElse Me.RulerToolStripMenuItem.CheckState = CheckState.Checked Then
             Form4.Owner = Me
             Form4.Show()
             Me.Activate()
@@ -90,7 +90,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This runs on KeyDown, so holding a key repeats the 1-pixel or 0.01 step.
     ''' </summary>
-    Private Sub Form1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim f2px, f4px As Integer
         Dim f2py, f4py As Integer
         f2px = Form2.Location.X

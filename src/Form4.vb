@@ -63,7 +63,7 @@ Public Class Form4
                 w = 20
         End Select
 
-        If Form1.Ru1erToolStripMenuItem.Checked Then
+        If Form1.RulerToolStripMenuItem.Checked Then
             Dim i As Byte
             Dim unit As Single
             Dim hw As Byte

@@ -143,7 +143,7 @@ Public Class FormTests
         Dim f1 = Shown()
         Dim f4 = PRE.My.Forms.Form4
         Assert.True(f4.Visible)
-        f1.Ru1erToolStripMenuItem.PerformClick()
+        f1.RulerToolStripMenuItem.PerformClick()
         Assert.Equal("False", PRE.My.Settings.c2)
         Assert.True(f4.Visible)
         f1.NaviGAPToolStripMenuItem.PerformClick()
@@ -152,12 +152,12 @@ Public Class FormTests
         f1.NaviGAPToolStripMenuItem.PerformClick()
         f4 = PRE.My.Forms.Form4
         Assert.True(f4.Visible)
-        f1.Ru1erToolStripMenuItem.PerformClick()
+        f1.RulerToolStripMenuItem.PerformClick()
         f1.NaviGAPToolStripMenuItem.PerformClick()
         Assert.True(f4.Visible)
-        f1.Ru1erToolStripMenuItem.PerformClick()
+        f1.RulerToolStripMenuItem.PerformClick()
         Assert.False(f4.Visible)
-        f1.Ru1erToolStripMenuItem.PerformClick()
+        f1.RulerToolStripMenuItem.PerformClick()
         Assert.Equal("True", PRE.My.Settings.c2)
         Assert.True(PRE.My.Forms.Form4.Visible)
     End Sub
@@ -231,7 +231,7 @@ Public Class FormTests
     <Fact>
     Public Sub NaviGapDrawsTheGapAndItsDividedGuide()
         Dim f1 = Shown()
-        f1.Ru1erToolStripMenuItem.Checked = False
+        f1.RulerToolStripMenuItem.Checked = False
         Dim f2 = PRE.My.Forms.Form2
         Dim f4 = PRE.My.Forms.Form4
         f2.dot6i = 300
@@ -323,7 +323,7 @@ Public Class FormTests
         PRE.My.Settings.Reload()
         Dim f1 = Shown()
         f1.TSComboBox2.SelectedIndex = 4
-        f1.Ru1erToolStripMenuItem.PerformClick()
+        f1.RulerToolStripMenuItem.PerformClick()
         KeyDown(Keys.Down Or Keys.Control)
         Dim y = PRE.My.Settings.f4y
         PRE.My.Settings.Save()
