@@ -18,7 +18,7 @@ Partial Public Class Form1
 
         ' Rejects space through comma, slash and everything above '9'. Control characters below 32
         ' pass, so Backspace and Enter still work, and only digits, '-' and '.' are typed.
-        If (e.KeyChar >= Chr(32) And e.KeyChar < Chr(45)) Or (e.KeyChar > Chr(57)) Or (e.KeyChar = Chr(47)) Then
+        If (e.KeyChar >= " "c And e.KeyChar < "-"c) Or (e.KeyChar > "9"c) Or (e.KeyChar = "/"c) Then
 
             Beep()
 
@@ -38,7 +38,7 @@ Partial Public Class Form1
 
 
         ' Same filter as TextBox5. Enter passes it, so the check below still fires.
-        If (e.KeyChar >= Chr(32) And e.KeyChar < Chr(45)) Or (e.KeyChar > Chr(57)) Or (e.KeyChar = Chr(47)) Then
+        If (e.KeyChar >= " "c And e.KeyChar < "-"c) Or (e.KeyChar > "9"c) Or (e.KeyChar = "/"c) Then
 
             Beep()
 

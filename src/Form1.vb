@@ -167,7 +167,7 @@ Partial Public Class Form1
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         ' Enter moves to the next tab stop and wraps around. The carriage return is marked handled
         ' so the box does not process it.
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If
@@ -185,7 +185,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If
@@ -199,7 +199,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If
@@ -213,7 +213,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(DirectCast(sender, Control), True, True, True, True)
             e.Handled = True
         End If

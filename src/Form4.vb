@@ -95,7 +95,6 @@ Public Class Form4
 
         If Form1.NaviGAPToolStripMenuItem.Checked = True Then
             Dim gp As Single
-            Dim sc As Single
             Dim unit As Single
             Dim gar As Single
             unit = mid / w
@@ -123,8 +122,7 @@ Public Class Form4
                     Case Is > 0
                         e.Graphics.DrawLine(Pens.Red, mid1 - gapx, 0, mid1 - gapx, 30)
                 End Select
-                sc = w
-                gp = gap / sc
+                gp = gap / w
                 ' Bands are tested in order, so each one catches values above the previous band.
                 ' The band picks a divisor n, and the orange line goes at gap/n labelled n. A gp
                 ' above -1 up to 1, or above 7, draws nothing. With w 2.87 and gap 7, gp is about
@@ -133,52 +131,52 @@ Public Class Form4
                     Case Is <= -6
                         gar = CSng(Math.Round(unit * gap / 7, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(7), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("7", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= -5
                         gar = CSng(Math.Round(unit * gap / 6, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(6), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("6", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= -4
                         gar = CSng(Math.Round(unit * gap / 5, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(5), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("5", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= -3
                         gar = CSng(Math.Round(unit * gap / 4, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(4), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("4", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= -2
                         gar = CSng(Math.Round(unit * gap / 3, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(3), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("3", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= -1
                         gar = CSng(Math.Round(unit * gap / 2, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid - gar, 0, mid - gar, 30)
-                        e.Graphics.DrawString(CStr(2), fnt1, Brushes.Orange, mid - gar, 2)
+                        e.Graphics.DrawString("2", fnt1, Brushes.Orange, mid - gar, 2)
                     Case Is <= 1
                     Case Is <= 2
                         gar = CSng(Math.Round(unit * gap / 2, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(2), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("2", fnt1, Brushes.Orange, mid1 - gar, 2)
                     Case Is <= 3
                         gar = CSng(Math.Round(unit * gap / 3, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(3), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("3", fnt1, Brushes.Orange, mid1 - gar, 2)
                     Case Is <= 4
                         gar = CSng(Math.Round(unit * gap / 4, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(4), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("4", fnt1, Brushes.Orange, mid1 - gar, 2)
                     Case Is <= 5
                         gar = CSng(Math.Round(unit * gap / 5, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(5), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("5", fnt1, Brushes.Orange, mid1 - gar, 2)
                     Case Is <= 6
                         gar = CSng(Math.Round(unit * gap / 6, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(6), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("6", fnt1, Brushes.Orange, mid1 - gar, 2)
                     Case Is <= 7
                         gar = CSng(Math.Round(unit * gap / 7, 0))
                         e.Graphics.DrawLine(Pens.Orange, mid1 - gar, 0, mid1 - gar, 30)
-                        e.Graphics.DrawString(CStr(7), fnt1, Brushes.Orange, mid1 - gar, 2)
+                        e.Graphics.DrawString("7", fnt1, Brushes.Orange, mid1 - gar, 2)
                 End Select
             End If
         End If
